@@ -698,6 +698,9 @@ Public Class MiscClasses
         Public AssetID As Integer
         Public QualID As String
 
+        Public Sub New()
+
+        End Sub
 
         Public Sub New(ByVal oDR As System.Data.DataRow)
 
