@@ -56,6 +56,7 @@ Partial Public Class frmReadBadge
             lblTagID.Text = String.Empty
             lblOfficerName.Text = String.Empty
             lblEmployeeID.Text = String.Empty
+            btnNewQualification.Visible = False
             ' Restarts badge reading, which stays off after a badge was found.
             tmrMain.Enabled = True
         Catch ex As Exception
@@ -65,6 +66,16 @@ Partial Public Class frmReadBadge
 
     Private Sub btnClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClear.Click
         ClearScreen()
+    End Sub
+
+    Private Sub btnNewQualification_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewQualification.Click
+        Try
+            Using f As New frmEditUserQual(CInt(TagRecord.EmployeeId))
+                f.ShowDialog()
+            End Using
+        Catch ex As Exception
+            LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnNewQualification_Click", ex.ToString)
+        End Try
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -95,6 +106,7 @@ Partial Public Class frmReadBadge
                         lblEmployeeID.Text = TagRecord.EmployeeId
                         RecordFound = True
                         lblStatus.Text = "Badge Aquired"
+                        btnNewQualification.Visible = True
                     End If
                 Next
                 ' A found badge leaves tmrMain off, so the result stays on screen until
