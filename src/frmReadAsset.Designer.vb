@@ -167,7 +167,7 @@ Partial Class frmReadAsset
         '
         'llTestFireToday
         '
-        Me.llTestFireToday.Location = New System.Drawing.Point(240, 57)
+        Me.llTestFireToday.Location = New System.Drawing.Point(240, 76)
         Me.llTestFireToday.Name = "llTestFireToday"
         Me.llTestFireToday.Size = New System.Drawing.Size(50, 19)
         Me.llTestFireToday.TabIndex = 43
@@ -183,7 +183,7 @@ Partial Class frmReadAsset
         '
         'llCleanToday
         '
-        Me.llCleanToday.Location = New System.Drawing.Point(240, 76)
+        Me.llCleanToday.Location = New System.Drawing.Point(240, 57)
         Me.llCleanToday.Name = "llCleanToday"
         Me.llCleanToday.Size = New System.Drawing.Size(50, 19)
         Me.llCleanToday.TabIndex = 45

@@ -32,6 +32,11 @@ Public Class ScreenTests
             Assert.Equal("Rifle", f.lblAssetType.Text)
             Assert.Equal(#11/1/2026#, f.dtpMonthlyDate.Value)
             Assert.Equal(#10/1/2026#, f.dtpQuarterlyDate.Value)
+            ' The "Today" link on the monthly picker's row sets that picker alone.
+            Dim Link As LinkLabel = f.Controls.OfType(Of LinkLabel)().Single(Function(l) l.Top = f.dtpMonthlyDate.Top)
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Link, {EventArgs.Empty})
+            Assert.Equal(Today, f.dtpMonthlyDate.Value.Date)
+            Assert.Equal(#10/1/2026#, f.dtpQuarterlyDate.Value)
             f.dtpSemiAnnualDate.Value = #12/1/2026#
             f.btnExit.PerformClick()
         End Using
@@ -41,7 +46,7 @@ Public Class ScreenTests
         Assert.Equal(2, Assets.Count)
         Assert.Equal("55", Assets(0)("AssetID").InnerText)
         Assert.Equal("101", Assets(1)("AssetID").InnerText)
-        Assert.Equal(#11/1/2026#.ToShortDateString, Assets(1)("MonthlyInspection").InnerText)
+        Assert.Equal(Today.ToShortDateString, Assets(1)("MonthlyInspection").InnerText)
         Assert.Equal(#10/1/2026#.ToShortDateString, Assets(1)("QuarterlyInspection").InnerText)
         Assert.Equal(#12/1/2026#.ToShortDateString, Assets(1)("SemiannualInspection").InnerText)
     End Sub
