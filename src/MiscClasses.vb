@@ -121,9 +121,8 @@ Public Class MiscClasses
                 End If
 
             Next
-            ' Only a failed ID read counts toward the limit. A failing SetReader is retried
-            ' without counting. The limit is passed after 101 counted failures, about 25 seconds
-            ' of 250 ms waits.
+            ' Each attempt that finds no tag, another tag or no reader counts toward the limit.
+            ' The limit is passed after 101 counted failures, about 25 seconds of 250 ms waits.
             While Not TagFound
                 ' The wait comes before the first attempt too, so even a tag already in range
                 ' costs 250 ms.
@@ -133,11 +132,13 @@ Public Class MiscClasses
                     Exit While
                 End If
                 If NordetorFunctions.SetReader(NordetorFunctions.RFID_FLAG.FLAG_00_SELECT_TAG, eTagType, retCode) Then
-                    If NordetorFunctions.ReadTagID(tagData, tagData.Capacity, eTagType, retCode) Then
+                    If NordetorFunctions.ReadTagID(tagData, tagData.Capacity, eTagType, retCode) AndAlso NordetorFunctions.ConvertToString(tagData) = TagID Then
                         TagFound = True
                     Else
                         y += 1
                     End If
+                Else
+                    y += 1
                 End If
             End While
             If TagFound Then
@@ -152,14 +153,16 @@ Public Class MiscClasses
                 If TagTextByteArray.Length > 0 Then
                     Dim tmpstring As String = ""
                     Try
-                        ' Pads with zero bytes to a whole number of 4-byte blocks. For example, 10
-                        ' bytes of UTF-8 become 12, which is written as 3 blocks.
+                        ' Pads with zero bytes to a whole number of 4-byte blocks, then adds an
+                        ' all-zero block, where GetTagString stops reading. For example, 10 bytes of
+                        ' UTF-8 become 16, which is written as 4 blocks.
                         While TagTextByteArray.Length Mod 4 <> 0
                             ReDim Preserve TagTextByteArray(TagTextByteArray.Length)
                             If TagTextByteArray.Length > 1000 Then Exit While
                         End While
-                        ' One pass per block: z runs 0 to (Length - 1) \ 4, so 12 bytes give z =
-                        ' 0, 1, 2.
+                        ReDim Preserve TagTextByteArray(TagTextByteArray.Length + 3)
+                        ' One pass per block: z runs 0 to (Length - 1) \ 4, so 16 bytes give z =
+                        ' 0, 1, 2, 3.
                         For z As Integer = 0 To (TagTextByteArray.Length - 1) \ 4
                             Dim tmpArray(3) As Byte
                             Try
@@ -169,16 +172,14 @@ Public Class MiscClasses
                             End Try
                             tmpstring &= utf8noBOM.GetString(tmpArray, 0, tmpArray.Length)
                             ' BlockstoSkip is the block being written, so it starts at the same
-                            ' offset GetTagString reads from. It advances only after a successful
-                            ' write, so after a failed write the next 4-byte chunk goes to the
-                            ' same block.
-                            If NordetorFunctions.WriteTagDataB(CurrentTagID, NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693, BlockstoSkip, tmpArray, tmpArray.Length, retCode) Then
-                                BlockstoSkip += 1
-                            Else
+                            ' offset GetTagString reads from. It advances after every write, so
+                            ' each 4-byte chunk keeps its own block even after a failed write.
+                            If Not NordetorFunctions.WriteTagDataB(CurrentTagID, NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693, BlockstoSkip, tmpArray, tmpArray.Length, retCode) Then
                                 ' This flag is set when a write fails, whatever its name. A set
                                 ' flag makes the function return False.
                                 success = True
                             End If
+                            BlockstoSkip += 1
                         Next
                     Catch ex As System.Exception
                         Throw ex
@@ -450,19 +451,19 @@ Public Class MiscClasses
                 If DR.Item("QuarterlyInspection").ToString = "" Then
                     QuarterlyInspection = "01/01/1900"
                 Else
-                    QuarterlyInspection = DR.Item("TestFireDate").ToString
+                    QuarterlyInspection = DR.Item("QuarterlyInspection").ToString
                 End If
 
                 If DR.Item("MonthlyInspection").ToString = "" Then
                     MonthlyInspection = "01/01/1900"
                 Else
-                    MonthlyInspection = DR.Item("CleaningDate").ToString
+                    MonthlyInspection = DR.Item("MonthlyInspection").ToString
                 End If
 
                 If DR.Item("SemiAnnuallInspection").ToString = "" Then
                     SemiAnnualInspection = "01/01/1900"
                 Else
-                    SemiAnnualInspection = DR.Item("InspectionDate").ToString
+                    SemiAnnualInspection = DR.Item("SemiAnnuallInspection").ToString
                 End If
 
                 If DR.Item("Misc").ToString <> "" Then
@@ -600,10 +601,10 @@ Public Class MiscClasses
                 If DR.Item("TagID").ToString IsNot Nothing Then
                     TagID = DR.Item("TagID").ToString
                 End If
-                ' DataRow.Item returns DBNull rather than Nothing for an existing column, so these
-                ' checks always pass. A DBNull _ID fails the Integer conversion, and the Catch
-                ' then leaves HandGunSerialNumber and EmployeeId unset.
-                If DR.Item("_ID") IsNot Nothing Then
+                ' DataRow.Item returns DBNull rather than Nothing for an existing column, so the
+                ' Nothing checks always pass. A DBNull _ID is skipped, as it would fail the Integer
+                ' conversion.
+                If DR.Item("_ID") IsNot DBNull.Value Then
                     DB_ID = CType(DR.Item("_ID"), Integer)
                 End If
                 If DR.Item("HandGunSerialNumber") IsNot Nothing Then
@@ -676,14 +677,13 @@ Public Class MiscClasses
             Try
                 QualID = oDR.Item("QualID").ToString
                 SerialNumber = oDR("SerialNumber").ToString
-                ' A DBNull reaches the Date conversion as "" and throws. The empty Catch then
-                ' leaves the remaining fields unset.
-                If oDR("DateQualified") IsNot Nothing Then
+                ' A null date column (DBNull) gets the "no date" value 01/01/1900.
+                If oDR("DateQualified") IsNot DBNull.Value Then
                     DateQualified = oDR("DateQualified").ToString
                 Else
                     DateQualified = "01/01/1900"
                 End If
-                If oDR("ExpirationDate") IsNot Nothing Then
+                If oDR("ExpirationDate") IsNot DBNull.Value Then
                     ExpirationDate = oDR("ExpirationDate").ToString
                 Else
                     ExpirationDate = "01/01/1900"

@@ -130,16 +130,16 @@ Public Class NordetorFunctions 'this is a bunches of functions in jetrfidp.dll
     End Enum
 
     ''' <summary>
-    ''' There are no explicit values, so the library receives 0 to 5 in declaration order, not the
-    ''' digits in the names. Reordering or inserting members changes what is sent.
+    ''' The library receives the digits in the names: 0 to 2 in declaration order, then the
+    ''' explicit 4, 5 and 8.
     ''' </summary>
     Public Enum RFID_TAGTYPE 'RFID tag types
         TAGTYPE_00_AUTO_DETECT
         TAGTYPE_01_ISO15693
         TAGTYPE_02_ICODE
-        TAGTYPE_04_ISO14443A
-        TAGTYPE_05_ISO14443B
-        TAGTYPE_08_FUJITSU
+        TAGTYPE_04_ISO14443A = 4
+        TAGTYPE_05_ISO14443B = 5
+        TAGTYPE_08_FUJITSU = 8
     End Enum
 
     ''' <summary>
