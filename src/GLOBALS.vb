@@ -29,9 +29,9 @@ Module GLOBALS
             End If
             Dim doc As New XmlDocument
             doc.Load(HandHeldDirectory & "AllAssets.XML")
-            ' The document's first child node is treated as the data root. Each of its children
-            ' becomes one record.
-            Dim dataRootNode As XmlNode = doc.ChildNodes(0)
+            ' The document's root element, after any XML declaration, is the data root. Each of
+            ' its children becomes one record.
+            Dim dataRootNode As XmlNode = doc.DocumentElement
 
             ' A child that is not an XmlElement fails the cast. The catch logs it, and the Finally
             ' returns only the records added before it.
@@ -65,6 +65,8 @@ Module GLOBALS
             AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "LoadAllLocations", e.ToString)
             Dim str As String = "Error loading Locations:  " & e.Message
             MsgBox(str)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
     End Sub
@@ -78,7 +80,7 @@ Module GLOBALS
         Try
             If File.Exists(HandHeldDirectory & "AllEmployees.XML") Then
                 doc.Load(HandHeldDirectory & "AllEmployees.XML")
-                Dim dataRootnode As XmlElement = doc.ChildNodes(0)
+                Dim dataRootnode As XmlElement = doc.DocumentElement
 
                 For Each childNode As XmlNode In dataRootnode.ChildNodes
                     employeeList.Add(New EmployeeRecord(childNode))
@@ -104,7 +106,7 @@ Module GLOBALS
         Try
             If File.Exists(HandHeldDirectory & "AllQualifications.XML") Then
                 doc.Load(HandHeldDirectory & "AllQualifications.xml")
-                Dim dataRootNode As XmlElement = doc.ChildNodes(0)
+                Dim dataRootNode As XmlElement = doc.DocumentElement
 
                 For Each childNode As XmlNode In dataRootNode.ChildNodes
                     qualDefList.Add(New QualificationDefinition(childNode))
@@ -128,7 +130,7 @@ Module GLOBALS
             doc = New XmlDocument
             ' Whitespace text nodes are kept when this document is loaded or saved.
             doc.PreserveWhitespace = True
-            doc.CreateProcessingInstruction("xml", "version='1.0'")
+            doc.AppendChild(doc.CreateProcessingInstruction("xml", "version='1.0'"))
 
         Catch e As Exception
             AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "setupXMLDocument", e.ToString)

@@ -46,10 +46,10 @@ Public Class frmEditUserQual
             dtpExpirationDAte.Value = Now.AddYears(1)
             If EditMode Then
                 'load the data 
-                dtpExpirationDAte.Value = uQual.ExpirationDate
                 ' Setting this raises dtpQualDate_ValueChanged when the value differs, which sets
-                ' the expiry to one year after it.
+                ' the expiry to one year after it, so the loaded expiry is set after it.
                 dtpQualDate.Value = uQual.DateQualified
+                dtpExpirationDAte.Value = uQual.ExpirationDate
                 Dim i As Integer
                 For i = 0 To cboQualification.Items.Count - 1
                     If uQual.QualDescription = cboQualification.Items(i).ToString Then
@@ -103,8 +103,7 @@ Public Class frmEditUserQual
             temp.DateQualified = Me.dtpQualDate.Value
 
             uQual = temp
-            SaveUserQualToXML(uQual)
-            Me.DialogResult = DialogResult.OK
+            If SaveUserQualToXML(uQual) Then Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub
@@ -126,9 +125,10 @@ Public Class frmEditUserQual
             If (System.IO.File.Exists(FileName)) Then
                 xDoc = New XmlDocument
                 xDoc.Load(FileName)
-                ' The existing root is detached so the new record can be added under it and the
-                ' root put back at 336. Earlier records are kept and the new one goes last.
-                root = xDoc.ChildNodes(0)
+                ' The existing root element, after any XML declaration, is detached so the new
+                ' record can be added under it and the root put back. Earlier records are kept and
+                ' the new one goes last.
+                root = xDoc.DocumentElement
                 xDoc.RemoveChild(root)
             Else
                 xDoc = GLOBALS.setupXMLDocument()
@@ -167,6 +167,7 @@ Public Class frmEditUserQual
             xDoc.Save(FileName)
 
             Me.Close()
+            Return True
         Catch ex As Exception
             MsgBox("Error saving user qualification:  " + ex.Message)
         End Try

@@ -216,16 +216,18 @@ Public Class frmInventory
             Next
             ' No file is written when nothing was scanned, yet the form still closes.
             If AssetList.Count > 0 Then
-                Dim Writer As XmlWriter = XmlWriter.Create(InventoryFile)
-                Dim SerialWriter As XmlSerializer = _
-                    New XmlSerializer(GetType(List(Of MiscClasses.AssetRecord)))
-                SerialWriter.Serialize(Writer, AssetList)
-                Writer.Close()
+                Using Writer As XmlWriter = XmlWriter.Create(InventoryFile)
+                    Dim SerialWriter As XmlSerializer = _
+                        New XmlSerializer(GetType(List(Of MiscClasses.AssetRecord)))
+                    SerialWriter.Serialize(Writer, AssetList)
+                    Writer.Close()
+                End Using
             End If
             Me.Close()
         Catch ex As Exception
             AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnSave_Click", ex.ToString)
             MsgBox(ex.Message)
+            tmrMain.Enabled = True
         End Try
 
     End Sub

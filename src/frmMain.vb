@@ -50,7 +50,7 @@ Public Class frmMain
 
             Dim ver As String = System.Reflection.Assembly.GetExecutingAssembly.FullName
             Dim ix As Integer = ver.IndexOf("Version=") + 8
-            ver = ver.Substring(ix, 7)
+            ver = ver.Substring(ix, ver.IndexOf(",", ix) - ix)
 
             Me.lblVersion.Text = "ver: " & ver
 

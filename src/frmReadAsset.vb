@@ -38,6 +38,7 @@ Public Class frmReadAsset
             Me.dtpSemiAnnualDate.Value = #1/1/1900#
             Me.dtpQuarterlyDate.Value = #1/1/1900#
             Me.txtMiscNotes.Text = ""
+            TagREcord = Nothing
         Catch ex As Exception
             AppLogger.LogMsg(LogLevel.ErrorSevere, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "ClearFields", ex.ToString)
         End Try
@@ -122,9 +123,9 @@ Public Class frmReadAsset
             If IO.File.Exists(fName) Then
                 xmlD = New System.Xml.XmlDocument
                 xmlD.Load(fName)
-                ' The first child node is detached so the new Asset can be added under it and the
-                ' node appended back as the document's single root before saving.
-                xmlEventNode = xmlD.ChildNodes(0)
+                ' The root element, after any XML declaration, is detached so the new Asset can be
+                ' added under it and the node appended back as the document's root before saving.
+                xmlEventNode = xmlD.DocumentElement
                 xmlD.RemoveChild(xmlEventNode)
             Else
                 xmlD = GLOBALS.setupXMLDocument()
@@ -211,13 +212,14 @@ Public Class frmReadAsset
                         SetFields()
                     End If
                 Next
-                If (Not I) Then
+                If (Not I) And CTagID <> LastTagID Then
                     MsgBox("Tag Id:  " + CTagID + vbCrLf + "Unknown Item", MsgBoxStyle.Information, "Item Not in database.")
                 End If
             End If
             If (TagREcord Is Nothing) Then
                 Me.tmrAIMain.Enabled = True
-                LastTagID = ""
+                ' Remembered so an unknown tag left in range is reported once.
+                LastTagID = CTagID
             End If
 
         Catch ex As Exception

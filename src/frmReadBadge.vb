@@ -124,6 +124,7 @@ Partial Public Class frmReadBadge
 
         Catch ex As Exception
             LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "tmrMain_Tick", ex.ToString)
+            tmrMain.Enabled = True
         End Try
     End Sub
 

@@ -24,7 +24,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub AssetScreenShowsTheAssetAndDoneAppendsItsInspections()
         Dim dir As String = NewHandheld()
-        File.WriteAllText(dir & "AssetUpdates.XML", "<AssetUpdates><Asset><AssetID>55</AssetID></Asset></AssetUpdates>")
+        File.WriteAllText(dir & "AssetUpdates.XML", "<?xml version=""1.0""?><AssetUpdates><Asset><AssetID>55</AssetID></Asset></AssetUpdates>")
         Using f As New frmReadAsset
             f.Show()
             PutTag(RifleTag)
@@ -40,10 +40,20 @@ Public Class ScreenTests
             f.dtpSemiAnnualDate.Value = #12/1/2026#
             f.btnExit.PerformClick()
         End Using
+        ' Clear Screen lets the shown asset go: Done then saves no dates over it.
+        Using f As New frmReadAsset
+            f.Show()
+            Assert.True(PumpUntil(Function() f.lblSerialNumber.Text = "R-5521"))
+            PutTag(Nothing)
+            f.btnClear.PerformClick()
+            f.btnExit.PerformClick()
+        End Using
+        Assert.Equal(Today, GLOBALS.AllAssets(0).MonthlyInspection)
         Dim Updates As New XmlDocument
         Updates.Load(dir & "AssetUpdates.XML")
         Dim Assets As XmlNodeList = Updates.SelectNodes("/AssetUpdates/Asset")
-        Assert.Equal(2, Assets.Count)
+        Assert.Equal(3, Assets.Count)
+        Assert.NotEqual("101", Assets(2)("AssetID").InnerText)
         Assert.Equal("55", Assets(0)("AssetID").InnerText)
         Assert.Equal("101", Assets(1)("AssetID").InnerText)
         Assert.Equal(Today.ToShortDateString, Assets(1)("MonthlyInspection").InnerText)
@@ -87,6 +97,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub NewQualificationFromTheBadgeScreenIsSaved()
         Dim dir As String = NewHandheld()
+        File.WriteAllText(dir & "NewUserQuals.XML", "<?xml version=""1.0""?><Qualifications><UserQual><QualID>1</QualID></UserQual></Qualifications>")
         ' Fills in and saves the dialog once it is open.
         Dim Filler As New Timer With {.Interval = 50}
         AddHandler Filler.Tick, Sub()
@@ -109,8 +120,8 @@ Public Class ScreenTests
         Dim Quals As New XmlDocument
         Quals.Load(dir & "NewUserQuals.XML")
         Dim Saved As XmlNodeList = Quals.SelectNodes("/Qualifications/UserQual")
-        Assert.Equal(2, Saved.Count)
-        For Each Qual As XmlNode In Saved
+        Assert.Equal(3, Saved.Count)
+        For Each Qual As XmlNode In Saved.Cast(Of XmlNode)().Skip(1)
             Assert.Equal("2", Qual("QualID").InnerText)
             Assert.Equal("7", Qual("EmployeeID").InnerText)
             Assert.Equal(#3/2/2026#.ToShortDateString, Qual("QualDate").InnerText)
@@ -123,12 +134,13 @@ Public Class ScreenTests
     Public Sub EditQualificationPreselectsTheExistingOne()
         NewHandheld()
         Dim Existing As New UserQualification(2, "Rifle") With {
-            .SerialNumber = "H-0042", .DateQualified = #3/2/2026#, .ExpirationDate = #3/2/2027#}
+            .SerialNumber = "H-0042", .DateQualified = #3/2/2026#, .ExpirationDate = #9/2/2026#}
         Using f As New frmEditUserQual(Existing, 7)
             f.Show()
             Assert.Equal("Rifle", f.cboQualification.SelectedItem.ToString)
             Assert.Equal("H-0042", f.cboSerialNumber.Text)
             Assert.Equal(#3/2/2026#, f.dtpQualDate.Value)
+            Assert.Equal(#9/2/2026#, f.dtpExpirationDAte.Value)
         End Using
     End Sub
 End Class

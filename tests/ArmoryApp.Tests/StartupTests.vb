@@ -10,6 +10,8 @@ Public Class StartupTests
                 Assert.Single(GLOBALS.AllEmployees)
                 Assert.Equal(2, GLOBALS.AllQualDEFS.Count)
                 Assert.Equal(New String() {"North Gate", "South Gate"}, GLOBALS.AllLocations)
+                ' The locations file is closed once read, so it can be written again.
+                File.AppendAllText(dir & "AllLocations.txt", "East Gate" & vbLf)
                 Assert.Equal("ver: 1.0.0.0", f.lblVersion.Text)
                 Dim LogFile As String = Assert.Single(Directory.GetFiles(dir, "LOG*"))
                 Assert.Contains(": ALWAYS: Starting NORVOVIK Armory Handheld applicaton version: 1.0.0.0", File.ReadAllText(LogFile))
@@ -21,7 +23,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub LoadersReadTheElementsOfEachRecord()
-        NewHandheld()
+        Dim dir As String = NewHandheld()
         Dim Rifle As AssetRecord = GLOBALS.AllAssets(0)
         Assert.Equal(101, Rifle.AssetID)
         Assert.Equal(RifleTag, Rifle.TagID)
@@ -45,6 +47,14 @@ Public Class StartupTests
 
         Assert.Equal(2, GLOBALS.AllQualDEFS(1).QualID)
         Assert.Equal("Rifle", GLOBALS.AllQualDEFS(1).Description)
+
+        ' An XML declaration before the data root is passed over.
+        For Each Name As String In {"AllAssets.XML", "AllEmployees.XML", "AllQualifications.XML"}
+            File.WriteAllText(dir & Name, "<?xml version=""1.0""?>" & File.ReadAllText(dir & Name))
+        Next
+        Assert.Equal(3, GLOBALS.LoadAllAssets().Count)
+        Assert.Single(GLOBALS.LoadAllEmployees())
+        Assert.Equal(2, GLOBALS.LoadAllQualDefs().Count)
     End Sub
 
     <Fact>
