@@ -20,13 +20,13 @@ Public Class MiscClasses
                         Return TagID
                     End If
                 Catch ex As Exception
-                    Logger.AppLogger.LogMsg(Logger.LogLevel.LOGERROR, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagID-ReadTagID", ex.ToString)
+                    Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagID-ReadTagID", ex.ToString)
                     Return ""
                 End Try
             End If
             Return ""
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.LOGERROR, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagID-SetReader", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagID-SetReader", ex.ToString)
             Return ""
         End Try
     End Function
@@ -92,7 +92,7 @@ Public Class MiscClasses
                     Return Nothing
                 End If
             Catch ex As Exception
-                Logger.AppLogger.LogMsg(Logger.LogLevel.LOGERROR, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagString", ex.ToString)
+                Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagString", ex.ToString)
                 MsgBox("ReadTagInfo error:  " & ex.Message)
                 Return Nothing
             End Try
@@ -198,7 +198,7 @@ Public Class MiscClasses
                 Return True
             End If
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.LOGERROR, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "WriteTagText", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "WriteTagText", ex.ToString)
             MsgBox(ex.Message)
         End Try
     End Function

@@ -26,7 +26,7 @@ Public Class frmInventory
             lblScanning.Visible = False
             lblScanning.ForeColor = System.Drawing.Color.LightGreen
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmInventory_Closing", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmInventory_Closing", ex.ToString)
         End Try
 
     End Sub
@@ -48,7 +48,7 @@ Public Class frmInventory
             Me.WindowState = FormWindowState.Maximized
 
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmInventory_Load", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmInventory_Load", ex.ToString)
         End Try
 
     End Sub
@@ -96,7 +96,7 @@ Public Class frmInventory
                                 "Unknown Item", MsgBoxStyle.Information, "Item Not in database.")
             End If
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "tmrMain_Tick", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "tmrMain_Tick", ex.ToString)
             MsgBox("An exception has occured in HandheldApp.tmrMain:  " & ex.ToString, MsgBoxStyle.Critical, "Handheld Exception")
         Finally
             tmrMain.Enabled = True
@@ -117,7 +117,7 @@ Public Class frmInventory
                 lblScanning.Visible = False
             End If
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "tmrScanning_Tick", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "tmrScanning_Tick", ex.ToString)
         End Try
     End Sub
 
@@ -148,7 +148,7 @@ Public Class frmInventory
                 AddToListView(AssRec)
             End If
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "CheckListView", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "CheckListView", ex.ToString)
         End Try
     End Sub
 
@@ -185,7 +185,7 @@ Public Class frmInventory
             End If
 
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "AddToListView", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "AddToListView", ex.ToString)
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -225,7 +225,7 @@ Public Class frmInventory
             End If
             Me.Close()
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnSave_Click", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnSave_Click", ex.ToString)
             MsgBox(ex.Message)
             tmrMain.Enabled = True
         End Try
@@ -259,7 +259,7 @@ Public Class frmInventory
             Next
 
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.ERRORS, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "cboLocation_SelectedIndexChanged", ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "cboLocation_SelectedIndexChanged", ex.ToString)
         End Try
 
     End Sub

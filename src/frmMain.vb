@@ -26,7 +26,7 @@ Public Class frmMain
             hr = st.hour
             st.hour += 1
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.ERR, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "SetTheCPUTime", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "SetTheCPUTime", ex.ToString)
         End Try
     End Sub
 
@@ -65,7 +65,7 @@ Public Class frmMain
             Logger.AppLogger.LogMsgUncond(Logger.LogLevel.ALWAYS, "Starting NORVOVIK Armory Handheld applicaton version: {0}", ver)
 
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.ERR, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmMain_Load", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "frmMain_Load", ex.ToString)
             MsgBox("Error in frmMain_Load:  " & ex.Message)
         End Try
     End Sub
@@ -83,7 +83,7 @@ Public Class frmMain
             f.Dispose()
             f = Nothing
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.ERR, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnReadBadge_Click", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnReadBadge_Click", ex.ToString)
         End Try
     End Sub
 
@@ -100,7 +100,7 @@ Public Class frmMain
             f.Dispose()
             f = Nothing
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.ERR, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnReadAsset_Click", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnReadAsset_Click", ex.ToString)
         End Try
     End Sub
 
@@ -115,7 +115,7 @@ Public Class frmMain
             invent.Dispose()
             invent = Nothing
         Catch ex As Exception
-            Logger.AppLogger.LogMsg(Logger.LogLevel.ERR, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnInventory_Click", ex.ToString)
+            Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "btnInventory_Click", ex.ToString)
             MsgBox(ex.Message)
         End Try
     End Sub

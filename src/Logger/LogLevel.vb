@@ -1,14 +1,11 @@
 Namespace Logger
     ''' <summary>
     ''' Lower values are more important. Logger.LogMsg passes a message whose level is at or below
-    ''' the logger's current level. ERR, ERRORS and LOGERROR are other names for Error.
+    ''' the logger's current level.
     ''' </summary>
     Public Enum LogLevel
         ALWAYS = 0
         ErrorSevere = 1
         [Error] = 2
-        ERR = [Error]
-        ERRORS = [Error]
-        LOGERROR = [Error]
     End Enum
 End Namespace
