@@ -30,7 +30,7 @@ Public Class MiscClasses
             Return ""
         End Try
     End Function
-    Shared Function GetTagString(ByVal TagIDIn As String, ByVal ReadBlocks As Integer) As String
+    Shared Function GetTagString(ByVal TagIDIn As String, ByVal EndBlock As Integer) As String
         Dim TagID As String, retCode As Integer = Nothing
         Dim tagData As New Text.StringBuilder(200)
         Dim eTagType As NordetorFunctions.RFID_TAGTYPE = NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693
@@ -63,9 +63,9 @@ Public Class MiscClasses
                     If TagID.StartsWith("E005") Then
                         StartBlock = 3
                     End If
-                    ' ReadBlocks is the block number to stop before, not a count. For an "E005"
-                    ' tag with ReadBlocks = 10, blocks 3 to 9 are read, seven at most.
-                    While StartBlock < ReadBlocks
+                    ' EndBlock is the block number to stop before. For an "E005" tag with
+                    ' EndBlock = 10, blocks 3 to 9 are read, seven at most.
+                    While StartBlock < EndBlock
                         ReDim BlocksRead(3)
                         If Not NordetorFunctions.ReadTagDataB(TagID, eTagType, StartBlock, BlockCount, BlocksRead, 4, retCode) Then
                             FailedReadCount += 1
@@ -106,7 +106,7 @@ Public Class MiscClasses
         Dim eTagType As NordetorFunctions.RFID_TAGTYPE = NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693
         Dim y As Integer = 0
         Dim TagFound As Boolean
-        Dim success As Boolean = False
+        Dim Failed As Boolean = False
         Dim utf8noBOM As New System.Text.UTF8Encoding()
         Try
             Dim TagTextArray As Char() = TagText.ToCharArray
@@ -143,12 +143,12 @@ Public Class MiscClasses
             End While
             If TagFound Then
                 CurrentTagID = NordetorFunctions.ConvertToString(tagData)
-                Dim BlockstoSkip As Integer
+                Dim CurrentBlock As Integer
                 ' Must match the start block used in GetTagString.
                 If CurrentTagID.StartsWith("E005") Then
-                    BlockstoSkip = 3
+                    CurrentBlock = 3
                 Else
-                    BlockstoSkip = 0
+                    CurrentBlock = 0
                 End If
                 If TagTextByteArray.Length > 0 Then
                     Dim tmpstring As String = ""
@@ -171,15 +171,13 @@ Public Class MiscClasses
                                 Exit For
                             End Try
                             tmpstring &= utf8noBOM.GetString(tmpArray, 0, tmpArray.Length)
-                            ' BlockstoSkip is the block being written, so it starts at the same
-                            ' offset GetTagString reads from. It advances after every write, so
-                            ' each 4-byte chunk keeps its own block even after a failed write.
-                            If Not NordetorFunctions.WriteTagDataB(CurrentTagID, NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693, BlockstoSkip, tmpArray, tmpArray.Length, retCode) Then
-                                ' This flag is set when a write fails, whatever its name. A set
-                                ' flag makes the function return False.
-                                success = True
+                            ' CurrentBlock starts at the same offset GetTagString reads from. It
+                            ' advances after every write, so each 4-byte chunk keeps its own block
+                            ' even after a failed write.
+                            If Not NordetorFunctions.WriteTagDataB(CurrentTagID, NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693, CurrentBlock, tmpArray, tmpArray.Length, retCode) Then
+                                Failed = True
                             End If
-                            BlockstoSkip += 1
+                            CurrentBlock += 1
                         Next
                     Catch ex As System.Exception
                         Throw ex
@@ -188,11 +186,9 @@ Public Class MiscClasses
             Else
                 y += 1
                 MsgBox("ReadTagID failed: ErrorCode=" & retCode, MsgBoxStyle.OkOnly, "ReadTagID")
-                success = True
+                Failed = True
             End If
-            ' Inverted on purpose: success = True means a failure was recorded, so the function
-            ' reports False.
-            If success Then
+            If Failed Then
                 Return False
             Else
                 Return True

@@ -201,18 +201,18 @@ Public Class frmReadAsset
                 LastTagID = ""
                 Exit Sub
             Else
-                Dim I As Boolean = False
+                Dim KnownAsset As Boolean = False
                 ' The loop does not stop at the first match: every record with this TagID is
                 ' loaded and beeped in turn, and the last one stays on screen.
                 For Each a As MiscClasses.AssetRecord In GLOBALS.AllAssets
                     If (a.TagID = CTagID) Then
                         GLOBALS.MakeHighBeep()
-                        I = True
+                        KnownAsset = True
                         Me.TagREcord = a
                         SetFields()
                     End If
                 Next
-                If (Not I) And CTagID <> LastTagID Then
+                If (Not KnownAsset) And CTagID <> LastTagID Then
                     MsgBox("Tag Id:  " + CTagID + vbCrLf + "Unknown Item", MsgBoxStyle.Information, "Item Not in database.")
                 End If
             End If
