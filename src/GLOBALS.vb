@@ -36,7 +36,7 @@ Module GLOBALS
             ' A child that is not an XmlElement fails the cast. The catch logs it, and the Finally
             ' returns only the records added before it.
             For Each element As XmlElement In dataRootNode.ChildNodes
-                AllAssets.Add(New AssetRecord(CType(element, XmlNode)))
+                AllAssets.Add(New AssetRecord(element))
             Next
             Return AllAssets
         Catch e As Exception
@@ -63,8 +63,7 @@ Module GLOBALS
             End If
         Catch e As Exception
             AppLogger.LogMsg(LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "LoadAllLocations", e.ToString)
-            Dim str As String = "Error loading Locations:  " & e.Message
-            MsgBox(str)
+            MsgBox("Error loading Locations:  " & e.Message)
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -150,11 +149,11 @@ Module GLOBALS
     Public Sub MakeHighBeep()
         ' Arguments follow the declared order of frequency, volume and duration in milliseconds.
         ' The high beep is 2913 at volume 100 for 8, and its result is ignored.
-        NordetorFunctions.BeepMe(2913, CInt(100), CInt(8))
+        NordetorFunctions.BeepMe(2913, 100, 8)
     End Sub
     Public Sub MakeLowBeep()
         ' The low tone is 1200 and lasts 12, longer than the high beep's 8.
-        NordetorFunctions.BeepMe(1200, CInt(100), 12)
+        NordetorFunctions.BeepMe(1200, 100, 12)
     End Sub
 
 End Module

@@ -7,7 +7,7 @@ Public Class MiscClasses
     ''' entry names which step failed.
     ''' </summary>
     Public Shared Function GetTagID() As String
-        Dim TagID As String, retcode As Integer = Nothing
+        Dim retcode As Integer = Nothing
         Dim tagData As New Text.StringBuilder(200)
         Dim eTagType As NordetorFunctions.RFID_TAGTYPE = NordetorFunctions.RFID_TAGTYPE.TAGTYPE_01_ISO15693
         Try
@@ -16,8 +16,7 @@ Public Class MiscClasses
                     ' The StringBuilder's capacity is passed as the size of the buffer the reader
                     ' may fill.
                     If NordetorFunctions.ReadTagID(tagData, tagData.Capacity, eTagType, retcode) Then
-                        TagID = NordetorFunctions.ConvertToString(tagData)
-                        Return TagID
+                        Return NordetorFunctions.ConvertToString(tagData)
                     End If
                 Catch ex As Exception
                     Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Name, "GetTagID-ReadTagID", ex.ToString)
@@ -471,7 +470,7 @@ Public Class MiscClasses
                 End If
 
                 If DR.Item("CheckedOutLocation").ToString <> "" Then
-                    CheckedOutLocation = DR.Item("CheckedOutLocation".ToString)
+                    CheckedOutLocation = DR.Item("CheckedOutLocation").ToString
                 End If
 
                 ' CurrentUser and LastUser are always blank records here. Only CurrentUserID comes

@@ -92,17 +92,13 @@ Public Class frmEditUserQual
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        ' temp refers to the same object as uQual, so the caller's object is changed in place.
-        Dim temp As MiscClasses.UserQualification = uQual
-
         'Save the data to the XML file.
         Try
-            temp.SerialNumber = Me.cboSerialNumber.Text
-            temp.ExpirationDate = Me.dtpExpirationDAte.Value
+            uQual.SerialNumber = Me.cboSerialNumber.Text
+            uQual.ExpirationDate = Me.dtpExpirationDAte.Value
 
-            temp.DateQualified = Me.dtpQualDate.Value
+            uQual.DateQualified = Me.dtpQualDate.Value
 
-            uQual = temp
             If SaveUserQualToXML(uQual) Then Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -188,15 +184,13 @@ Public Class frmEditUserQual
 
 
     Private Sub cboQualification_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboQualification.SelectedIndexChanged
-        Dim temp As New MiscClasses.QualificationDefinition
-        temp = CType(cboQualification.SelectedItem, MiscClasses.QualificationDefinition)
-        uQual.QualDescription = temp.Description
-        uQual.QualID = temp.QualID
+        Dim QualDef As MiscClasses.QualificationDefinition = CType(cboQualification.SelectedItem, MiscClasses.QualificationDefinition)
+        uQual.QualDescription = QualDef.Description
+        uQual.QualID = QualDef.QualID
     End Sub
 
     Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
         Dim myAsset As MiscClasses.AssetRecord
-        Dim TagData As String = ""
         Dim tagID As String = ""
         Try
             Dim i As Integer

@@ -55,9 +55,6 @@ Public Class frmInventory
 
 
     Private Sub tmrMain_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrMain.Tick
-        Dim Asset As MiscClasses.AssetRecord = Nothing
-        Dim Message As String = ""
-
         Try
             ' The timer is off while a tag is handled so a tick cannot re-enter while a message
             ' box is open; Finally turns it back on.
@@ -195,8 +192,7 @@ Public Class frmInventory
         If Not Suffix.StartsWith(".") Then Suffix = "." & Suffix
         ' The 17-digit stamp includes milliseconds, so saves in the same second get different
         ' names: ("Inv_A_", "XML") gives "Inv_A_" + 17 digits + ".XML".
-        Dim File As String = Prefix & Format(Now, "yyyyMMddHHmmssfff") & Suffix
-        Return File
+        Return Prefix & Format(Now, "yyyyMMddHHmmssfff") & Suffix
     End Function
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click

@@ -21,9 +21,7 @@ Public Class frmMain
     Private Sub SetTheCPUTime()
         Try
             Dim st As SYSTEMTIME
-            Dim hr As Int16
             GetSystemTime(st)
-            hr = st.hour
             st.hour += 1
         Catch ex As Exception
             Logger.AppLogger.LogMsg(Logger.LogLevel.Error, "Exception occurred in:  {0}.{1}.  Error = {2}", Me.Name, "SetTheCPUTime", ex.ToString)

@@ -187,8 +187,6 @@ Public Class frmReadAsset
     End Sub
 
     Private Sub tmrAIMain_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAIMain.Tick
-        Dim UsedAsset As MiscClasses.AssetRecord = Nothing
-        Dim ECInfo As String = ""
         Dim CTagID As String = ""
         Try
             ' Polling stops while a tag is handled so the message box and the lookup cannot start
